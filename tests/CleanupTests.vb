@@ -1,0 +1,101 @@
+Public Class CleanupTests
+
+    ' Two checked categories with files and a subfolder, one unchecked category, and a trash.
+    Private Shared Function Tree() As String
+        Dim Dir As String = NewScratch()
+        Put(Dir & "/u\temp/a.tmp", 1024)
+        Put(Dir & "/u\temp/sub/b.tmp", 2048)
+        Put(Dir & "/u\Downloads/c.zip", 512)
+        Put(Dir & "/u\.thumbnails/d.png", 10)
+        Put(Dir & "/data/Trash/files/old/e.txt", 10)
+        Put(Dir & "/data/Trash/info/old.trashinfo", 10)
+        Return Dir
+    End Function
+
+    ' Every file and folder below a folder, with the size of each file.
+    Private Shared Function Disk(ByVal dir As String) As String()
+        Return Directory.GetFileSystemEntries(dir, "*", SearchOption.AllDirectories).
+            Select(Function(p) p & If(IO.File.Exists(p), " " & New FileInfo(p).Length, "")).OrderBy(Function(p) p).ToArray()
+    End Function
+
+    ' The distinct rows of the list: path, size and kind.
+    Private Shared Function Rows(ByVal form As ZalroRa.ManualClean) As String()
+        Return form.rar.Items.Cast(Of ListViewItem)().
+            Select(Function(i) String.Join(" | ", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).
+            Distinct().OrderBy(Function(r) r).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Analysis_ListsTheCheckedCategories_AndChangesNothing()
+        Dim Dir As String = Tree()
+        Dim Before As String() = Disk(Dir)
+        Using Form = Window("CheckBox3", "CheckBox7", "CheckBox9")
+            Form.Button4.PerformClick()
+            Assert.Equal({Dir & "/u\Downloads/c.zip | 512 Byte | Datei",
+                          Dir & "/u\temp/a.tmp | 1 KB | Datei",
+                          Dir & "/u\temp/sub | 2 KB | Ordner",
+                          Dir & "/u\temp/sub/b.tmp | 2 KB | Datei"}, Rows(Form))
+            ' Two slots of the temporary folders name u\temp, and each lists it.
+            Assert.Equal("Es wurde(n) insgesamt 5 Datei(en) und 2 Ordner entdeckt, mit einer insgesamten Größe von 10,5 KB!", Form.Label1.Text)
+            Assert.Equal(Color.OrangeRed, Form.Label1.ForeColor)
+        End Using
+        Assert.Equal(Before, Disk(Dir))
+    End Sub
+
+    <Fact>
+    Public Sub Cleanup_DeletesTheCheckedCategories_AndEmptiesTheTrash()
+        Dim Dir As String = Tree()
+        Using Form = Window("CheckBox3", "CheckBox7", "CheckBox9")
+            Form.Button5.PerformClick()
+            Assert.Equal({Dir & "/u\Downloads/c.zip | 512 Byte | Datei",
+                          Dir & "/u\temp/a.tmp | 1 KB | Datei",
+                          Dir & "/u\temp/sub | 0 Byte | Ordner",
+                          Dir & "/u\temp/sub/b.tmp | 2 KB | Datei"}, Rows(Form))
+            Assert.Equal("Es wurde(n) insgesamt 3 Datei(en) und 1 Ordner gelöscht, mit einer insgesamten Größe von 3,5 KB!", Form.Label1.Text)
+            Assert.Equal(Color.Green, Form.Label1.ForeColor)
+        End Using
+        Assert.Equal({Dir & "/data", Dir & "/data/Trash", Dir & "/data/Trash/files", Dir & "/data/Trash/info",
+                      Dir & "/u\.thumbnails", Dir & "/u\.thumbnails/d.png 10", Dir & "/u\Downloads", Dir & "/u\temp"}, Disk(Dir))
+    End Sub
+
+    <Fact>
+    Public Sub MozillaProfiles_AreTakenFromTheSeventhLineOfProfilesIni()
+        Dim Dir As String = NewScratch()
+        Dim AppData As String = Dir & "/cfg\"
+        IO.File.WriteAllLines(AppData & "Mozilla\Firefox\profiles.ini",
+            {"[General]", "StartWithLastProfile=1", "", "[Profile0]", "Name=default", "IsRelative=1", "Path=Profiles/abc.default"})
+        Put(AppData & "Mozilla\Firefox\Profiles\abc.default\cookies.sqlite", 10)
+        ' Too short a file leaves the profile out of the path.
+        IO.File.WriteAllLines(AppData & "Thunderbird\profiles.ini", {"[General]", "StartWithLastProfile=1"})
+        Put(AppData & "Thunderbird\\cookies.sqlite", 10)
+        Using Form = Window("CheckBox11")
+            Form.Button4.PerformClick()
+            Assert.Equal({AppData & "Thunderbird\\cookies.sqlite", AppData & "Mozilla\Firefox\Profiles\abc.default\cookies.sqlite"}, Listed(Form))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Sizes_AreShownInSteps_Of1024_AndAddedAcrossUnits()
+        Dim Dir As String = NewScratch()
+        Put(Dir & "/f/a", 1023)
+        Put(Dir & "/f/g/b", 1537)
+        Assert.Equal("1023 Byte", ZalroRa.Warten.FileSize(Dir & "/f/a"))
+        Assert.Equal("1,5 KB", ZalroRa.Warten.FileSize(Dir & "/f/g/b"))
+        Assert.Equal("2,5 KB", ZalroRa.Warten.DirSize(Dir & "/f"))
+        Assert.Equal("2 KB", ZalroRa.Warten.FileSizeAdd("1,5 KB", "512 Byte"))
+        Assert.Equal("1 GB", ZalroRa.Warten.FileSizeAdd("1023,5 MB", "512 KB"))
+    End Sub
+
+    <Fact>
+    Public Sub RestorePoint_CannotBeCreatedHere_AndStopsTheCleanupBeforeAnyDeletion()
+        Dim Dir As String = Tree()
+        Dim Before As String() = Disk(Dir)
+        Using Form = Window("CheckBox3")
+            Form.CheckBox10.Checked = True
+            Assert.Contains("ActiveX", Assert.ThrowsAny(Of Exception)(Sub() Form.Button5.PerformClick()).Message)
+            Assert.Empty(Form.rar.Items)
+        End Using
+        Assert.Equal(Before, Disk(Dir))
+    End Sub
+
+End Class
