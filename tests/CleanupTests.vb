@@ -87,15 +87,25 @@ Public Class CleanupTests
     End Sub
 
     <Fact>
-    Public Sub RestorePoint_CannotBeCreatedHere_AndStopsTheCleanupBeforeAnyDeletion()
+    Public Sub RestorePoint_IsCreatedByAnalysisAndCleanup_WhichThenDeletesAsUsual()
         Dim Dir As String = Tree()
-        Dim Before As String() = Disk(Dir)
-        Using Form = Window("CheckBox3")
-            Form.CheckBox10.Checked = True
-            Assert.Contains("ActiveX", Assert.ThrowsAny(Of Exception)(Sub() Form.Button5.PerformClick()).Message)
-            Assert.Empty(Form.rar.Items)
-        End Using
-        Assert.Equal(Before, Disk(Dir))
+        Dim Output As New StringWriter()
+        Dim Before As TextWriter = Console.Out
+        Console.SetOut(Output)
+        Try
+            Using Form = Window("CheckBox7")
+                Form.CheckBox10.Checked = True
+                Form.Button4.PerformClick()
+                Assert.Matches("^Wiederherstellungspunkt erstellt: .+ Backup\r?\n$", Output.ToString())
+                Form.Button5.PerformClick()
+                Assert.Matches("^(Wiederherstellungspunkt erstellt: .+ Backup\r?\n){2}$", Output.ToString())
+                Assert.Equal("Es wurde(n) insgesamt 1 Datei(en) und 0 Ordner gelöscht, mit einer insgesamten Größe von 512 Byte!", Form.Label1.Text)
+                Assert.Equal(Color.Green, Form.Label1.ForeColor)
+            End Using
+        Finally
+            Console.SetOut(Before)
+        End Try
+        Assert.False(IO.File.Exists(Dir & "/u\Downloads/c.zip"))
     End Sub
 
 End Class

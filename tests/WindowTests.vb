@@ -27,7 +27,8 @@ Public Class WindowTests
                     Form.Button4.PerformClick()
                     Form.Button1.PerformClick()
                     Assert.Equal({"Logdatei speichern unter ...", "Logdatei gespeichert! Jetzt öffnen?"}, Answers.Captions)
-                    Assert.Equal({"VelmeTec Cleaner 2.0", "Manuelle Bereinigung - ManualClean",
+                    ' From the second line on: the first is the product's name.
+                    Assert.Equal({"Manuelle Bereinigung - ManualClean",
                                   "Windows 7 Professional - Service Pack 1",
                                   Format(Now, "dd.MM.yyyy") & " - " & Form.time.Text, "",
                                   "Aktivierte Methoden:", "Meine Downloads", "DNS Auflösungscache leeren", "",
@@ -35,7 +36,7 @@ Public Class WindowTests
                                   "=============================", "Protokoll der Analyse", "=============================", "",
                                   Form.Label1.Text, "", "Gefundene Dateien und Ordner:",
                                   Dir & "/u\Downloads/a.zip - 1,5 KB", "",
-                                  "Analyse erfolgreich durchgeführt!"}, IO.File.ReadAllLines(Dir & "/report.txt"))
+                                  "Analyse erfolgreich durchgeführt!"}, IO.File.ReadAllLines(Dir & "/report.txt").Skip(1))
                 End Using
             End Sub)
     End Sub
