@@ -380,11 +380,14 @@ Public Class ManualClean
 
         For y278 As Integer = 1 To Ordner.Count - 1
             If Ordner(y278) <> Nothing Then
-                If File.Exists(Ordner(y278)) Then
-                    For Each filePath As String In My.Computer.FileSystem.GetFiles _
-                        (Ordner(y278), FileIO.SearchOption.SearchAllSubDirectories, "*.*")
-                        File.SetAttributes(filePath, FileAttributes.Normal)
-                    Next
+                If Directory.Exists(Ordner(y278)) Then
+                    Try
+                        For Each filePath As String In My.Computer.FileSystem.GetFiles _
+                            (Ordner(y278), FileIO.SearchOption.SearchAllSubDirectories, "*.*")
+                            File.SetAttributes(filePath, FileAttributes.Normal)
+                        Next
+                    Catch
+                    End Try
                 End If
             End If
         Next
@@ -745,6 +748,10 @@ Public Class ManualClean
 
         End If
 
+
+        '-- DNS Resolver Cache löschen --
+
+        If CheckBox9.Checked = True Then Shell("ipconfig /flushdns", AppWinStyle.Hide)
 
         ' Size counts the folder rows. The file count is the remaining rows.
         Dim Size3 = "0 Byte"
@@ -1137,7 +1144,9 @@ Public Class ManualClean
 
         For y284 As Integer = 1 To Ordner.Count - 1
             Try
-                Dim dirs As String() = Directory.GetDirectories(Ordner(y284), "*.*", SearchOption.AllDirectories)
+                ' Only the folders directly below the entry, as cleanup deletes each of them with
+                ' all the folders inside.
+                Dim dirs As String() = Directory.GetDirectories(Ordner(y284), "*.*", SearchOption.TopDirectoryOnly)
                 Dim dir1 As String
                 For Each dir1 In dirs
                     If Directory.Exists(dir1) Then
@@ -1375,9 +1384,15 @@ Public Class ManualClean
 
         End If
 
-        '-- DNS Resolver Cache löschen --
+        '-- Doppelt gefundene Pfade nur einmal auflisten --
 
-        If CheckBox9.Checked = True Then Shell("ipconfig /flushdns", AppWinStyle.Hide)
+        ' Several slots and passes reach the same path, for example the slots 24 and 82, or a log
+        ' file in a temporary folder. Cleanup deletes it in the first pass that reaches it and
+        ' lists it once, so the first row is kept here and the later ones are removed.
+        Dim Gefunden As New HashSet(Of String)
+        For Each Eintrag As ListViewItem In rar.Items.Cast(Of ListViewItem)().ToArray()
+            If Not Gefunden.Add(Eintrag.Text) Then rar.Items.Remove(Eintrag)
+        Next
 
         Dim Size = 0
 
@@ -1388,7 +1403,8 @@ Public Class ManualClean
         Dim Size3 = "0 Byte"
 
         For y307 As Integer = 0 To rar.Items.Count - 1
-            Size3 = Warten.FileSizeAdd(Size3, rar.Items.Item(y307).SubItems(1).Text)
+            ' A folder row shows the size of its content, whose files are rows of their own.
+            If rar.Items.Item(y307).SubItems(2).Text = "Datei" Then Size3 = Warten.FileSizeAdd(Size3, rar.Items.Item(y307).SubItems(1).Text)
         Next
 
         ' Same count rule as after cleanup: rows marked "Ordner" are folders, and all other rows

@@ -1,10 +1,22 @@
 Public Class CleanupTests
 
-    ' Two checked categories with files and a subfolder, one unchecked category, and a trash.
+    ' An ipconfig ahead of the stand-in on PATH, which notes each call in ipconfig.log of the
+    ' current folder.
+    Shared Sub New()
+        Dim Bin As String = Path.Combine(Path.GetTempPath(), "bin-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Bin)
+        IO.File.WriteAllText(Bin & "/ipconfig", "#!/bin/sh" & vbLf & "echo ""$@"" >> ipconfig.log" & vbLf)
+        Process.Start("chmod", "+x " & Bin & "/ipconfig").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", Bin & ":" & Environment.GetEnvironmentVariable("PATH"))
+    End Sub
+
+    ' Two checked categories with files and nested subfolders, one unchecked category, and a
+    ' trash.
     Private Shared Function Tree() As String
         Dim Dir As String = NewScratch()
         Put(Dir & "/u\temp/a.tmp", 1024)
         Put(Dir & "/u\temp/sub/b.tmp", 2048)
+        Put(Dir & "/u\temp/sub/deep/f.tmp", 512)
         Put(Dir & "/u\Downloads/c.zip", 512)
         Put(Dir & "/u\.thumbnails/d.png", 10)
         Put(Dir & "/data/Trash/files/old/e.txt", 10)
@@ -18,11 +30,11 @@ Public Class CleanupTests
             Select(Function(p) p & If(IO.File.Exists(p), " " & New FileInfo(p).Length, "")).OrderBy(Function(p) p).ToArray()
     End Function
 
-    ' The distinct rows of the list: path, size and kind.
+    ' The rows of the list: path, size and kind.
     Private Shared Function Rows(ByVal form As ZalroRa.ManualClean) As String()
         Return form.rar.Items.Cast(Of ListViewItem)().
             Select(Function(i) String.Join(" | ", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).
-            Distinct().OrderBy(Function(r) r).ToArray()
+            OrderBy(Function(r) r).ToArray()
     End Function
 
     <Fact>
@@ -31,14 +43,18 @@ Public Class CleanupTests
         Dim Before As String() = Disk(Dir)
         Using Form = Window("CheckBox3", "CheckBox7", "CheckBox9")
             Form.Button4.PerformClick()
+            ' Two slots of the temporary folders name u\temp: each path is listed once, the
+            ' folder sub with its content, and the totals are those of the cleanup below.
             Assert.Equal({Dir & "/u\Downloads/c.zip | 512 Byte | Datei",
                           Dir & "/u\temp/a.tmp | 1 KB | Datei",
-                          Dir & "/u\temp/sub | 2 KB | Ordner",
-                          Dir & "/u\temp/sub/b.tmp | 2 KB | Datei"}, Rows(Form))
-            ' Two slots of the temporary folders name u\temp, and each lists it.
-            Assert.Equal("Es wurde(n) insgesamt 5 Datei(en) und 2 Ordner entdeckt, mit einer insgesamten Größe von 10,5 KB!", Form.Label1.Text)
+                          Dir & "/u\temp/sub | 2,5 KB | Ordner",
+                          Dir & "/u\temp/sub/b.tmp | 2 KB | Datei",
+                          Dir & "/u\temp/sub/deep/f.tmp | 512 Byte | Datei"}, Rows(Form))
+            Assert.Equal("Es wurde(n) insgesamt 4 Datei(en) und 1 Ordner entdeckt, mit einer insgesamten Größe von 4 KB!", Form.Label1.Text)
             Assert.Equal(Color.OrangeRed, Form.Label1.ForeColor)
         End Using
+        ' Nor is the DNS cache flushed: ipconfig would have noted it by now.
+        Threading.Thread.Sleep(1000)
         Assert.Equal(Before, Disk(Dir))
     End Sub
 
@@ -50,11 +66,18 @@ Public Class CleanupTests
             Assert.Equal({Dir & "/u\Downloads/c.zip | 512 Byte | Datei",
                           Dir & "/u\temp/a.tmp | 1 KB | Datei",
                           Dir & "/u\temp/sub | 0 Byte | Ordner",
-                          Dir & "/u\temp/sub/b.tmp | 2 KB | Datei"}, Rows(Form))
-            Assert.Equal("Es wurde(n) insgesamt 3 Datei(en) und 1 Ordner gelöscht, mit einer insgesamten Größe von 3,5 KB!", Form.Label1.Text)
+                          Dir & "/u\temp/sub/b.tmp | 2 KB | Datei",
+                          Dir & "/u\temp/sub/deep/f.tmp | 512 Byte | Datei"}, Rows(Form))
+            Assert.Equal("Es wurde(n) insgesamt 4 Datei(en) und 1 Ordner gelöscht, mit einer insgesamten Größe von 4 KB!", Form.Label1.Text)
             Assert.Equal(Color.Green, Form.Label1.ForeColor)
         End Using
-        Assert.Equal({Dir & "/data", Dir & "/data/Trash", Dir & "/data/Trash/files", Dir & "/data/Trash/info",
+        ' ipconfig runs on its own: its note of the flush comes a moment later.
+        For Wait As Integer = 1 To 50
+            If IO.File.Exists(Dir & "/ipconfig.log") Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Threading.Thread.Sleep(100)
+        Assert.Equal({Dir & "/data", Dir & "/data/Trash", Dir & "/data/Trash/files", Dir & "/data/Trash/info", Dir & "/ipconfig.log 10",
                       Dir & "/u\.thumbnails", Dir & "/u\.thumbnails/d.png 10", Dir & "/u\Downloads", Dir & "/u\temp"}, Disk(Dir))
     End Sub
 
