@@ -378,12 +378,12 @@ Public Class ManualClean
 
         '-- Dateien löschen --
 
-        For y278 As Integer = 1 To Ordner.Count - 1
-            If Ordner(y278) <> Nothing Then
-                If Directory.Exists(Ordner(y278)) Then
+        For i As Integer = 1 To Ordner.Count - 1
+            If Ordner(i) <> Nothing Then
+                If Directory.Exists(Ordner(i)) Then
                     Try
                         For Each filePath As String In My.Computer.FileSystem.GetFiles _
-                            (Ordner(y278), FileIO.SearchOption.SearchAllSubDirectories, "*.*")
+                            (Ordner(i), FileIO.SearchOption.SearchAllSubDirectories, "*.*")
                             File.SetAttributes(filePath, FileAttributes.Normal)
                         Next
                     Catch
@@ -392,22 +392,22 @@ Public Class ManualClean
             End If
         Next
 
-        For y285 As Integer = 1 To Dateien.Count - 1
+        For i As Integer = 1 To Dateien.Count - 1
             ' A slot of an unchecked category is Nothing. For strings, <> Nothing is also False
             ' for an empty string, so an empty path is skipped too.
-            If Dateien(y285) <> Nothing Then
-                If File.Exists(Dateien(y285)) Then
+            If Dateien(i) <> Nothing Then
+                If File.Exists(Dateien(i)) Then
                     ' The size is read before deletion because it cannot be measured afterwards.
                     ' It reaches column 1 only if the delete succeeds.
-                    Dim NewSize = Warten.FileSize(Dateien(y285))
+                    Dim NewSize = Warten.FileSize(Dateien(i))
                     Try
                         ' Attributes are reset first because File.Delete throws
                         ' UnauthorizedAccessException on a read-only file. A file that still
                         ' cannot be deleted lands in the empty Catch and is not listed, so the
                         ' list holds only what was actually removed.
-                        SetAttr(Dateien(y285), vbNormal)
-                        File.Delete(Dateien(y285))
-                        Dim NewItem = New ListViewItem(Dateien(y285))
+                        SetAttr(Dateien(i), vbNormal)
+                        File.Delete(Dateien(i))
+                        Dim NewItem = New ListViewItem(Dateien(i))
                         NewItem.SubItems.Add(NewSize)
                         NewItem.SubItems.Add("Datei")
                         rar.Items.Add(NewItem)
@@ -420,7 +420,7 @@ Public Class ManualClean
 
         '-- Ordner löschen --
 
-        For y279 As Integer = 1 To Ordner.Count - 1
+        For i As Integer = 1 To Ordner.Count - 1
             ' Several slots hold the same path, for example 17 and 75, 23 and 81, or 1, 22 and 80.
             ' The later pass only sees files the earlier one could not delete.
             Try
@@ -428,7 +428,7 @@ Public Class ManualClean
                 ' swallows, and that is how unchecked categories are skipped here. A missing
                 ' folder, or a single unreadable subfolder anywhere below it, also throws, and
                 ' then the whole entry contributes nothing.
-                Dim files As String() = Directory.GetFiles(Ordner(y279), "*.*", SearchOption.AllDirectories)
+                Dim files As String() = Directory.GetFiles(Ordner(i), "*.*", SearchOption.AllDirectories)
                 Dim file1 As String
                 For Each file1 In files
                     ' This is checked again because a file can disappear between enumeration and
@@ -450,12 +450,12 @@ Public Class ManualClean
             End Try
         Next
 
-        For y286 As Integer = 1 To Ordner.Count - 1
+        For i As Integer = 1 To Ordner.Count - 1
             Try
                 ' This pass runs after all the file passes, so the folders that remain mostly hold
                 ' files that could not be deleted. The top folder of each entry is never removed,
                 ' only the folders beneath it.
-                Dim dirs As String() = Directory.GetDirectories(Ordner(y286), "*.*", SearchOption.AllDirectories)
+                Dim dirs As String() = Directory.GetDirectories(Ordner(i), "*.*", SearchOption.AllDirectories)
                 Dim dir1 As String
                 For Each dir1 In dirs
                     ' GetDirectories returns nested folders as well. Once a parent has been
@@ -757,15 +757,15 @@ Public Class ManualClean
         Dim Size3 = "0 Byte"
         Dim Size As Integer = 0
 
-        For y291 As Integer = 0 To rar.Items.Count - 1
+        For i As Integer = 0 To rar.Items.Count - 1
             ' Column 2 holds the literal "Datei" or "Ordner", and the folder count depends on this
             ' exact text.
-            If rar.Items.Item(y291).SubItems(2).Text = "Ordner" Then Size += 1
+            If rar.Items.Item(i).SubItems(2).Text = "Ordner" Then Size += 1
         Next
 
-        For y292 As Integer = 0 To rar.Items.Count - 1
+        For i As Integer = 0 To rar.Items.Count - 1
             ' Sizes are summed as the display strings from column 1, starting from "0 Byte".
-            Size3 = Warten.FileSizeAdd(Size3, rar.Items.Item(y292).SubItems(1).Text)
+            Size3 = Warten.FileSizeAdd(Size3, rar.Items.Item(i).SubItems(1).Text)
         Next
 
         ' For example, 10 rows of which 3 are folders is reported as 7 files and 3 folders.
@@ -1103,13 +1103,13 @@ Public Class ManualClean
 
         '-- Dateien suchen --
 
-        For y278 As Integer = 1 To Dateien.Count - 1
+        For i As Integer = 1 To Dateien.Count - 1
             ' Files that exist are listed with their size and left untouched.
-            If Dateien(y278) <> Nothing Then
-                If File.Exists(Dateien(y278)) Then
-                    Dim NewSize = Warten.FileSize(Dateien(y278))
+            If Dateien(i) <> Nothing Then
+                If File.Exists(Dateien(i)) Then
+                    Dim NewSize = Warten.FileSize(Dateien(i))
                     Try
-                        Dim NewItem = New ListViewItem(Dateien(y278))
+                        Dim NewItem = New ListViewItem(Dateien(i))
                         NewItem.SubItems.Add(NewSize)
                         NewItem.SubItems.Add("Datei")
                         rar.Items.Add(NewItem)
@@ -1118,13 +1118,13 @@ Public Class ManualClean
 
                 End If
             End If
-        Next y278
+        Next i
 
         '-- Sonstiges --
 
-        For y279 As Integer = 1 To Ordner.Count - 1
+        For i As Integer = 1 To Ordner.Count - 1
             Try
-                Dim files As String() = Directory.GetFiles(Ordner(y279), "*.*", SearchOption.AllDirectories)
+                Dim files As String() = Directory.GetFiles(Ordner(i), "*.*", SearchOption.AllDirectories)
                 Dim file1 As String
                 For Each file1 In files
                     If File.Exists(file1) Then
@@ -1140,13 +1140,13 @@ Public Class ManualClean
                 Next file1
             Catch
             End Try
-        Next y279
+        Next i
 
-        For y284 As Integer = 1 To Ordner.Count - 1
+        For i As Integer = 1 To Ordner.Count - 1
             Try
                 ' Only the folders directly below the entry, as cleanup deletes each of them with
                 ' all the folders inside.
-                Dim dirs As String() = Directory.GetDirectories(Ordner(y284), "*.*", SearchOption.TopDirectoryOnly)
+                Dim dirs As String() = Directory.GetDirectories(Ordner(i), "*.*", SearchOption.TopDirectoryOnly)
                 Dim dir1 As String
                 For Each dir1 In dirs
                     If Directory.Exists(dir1) Then
@@ -1162,7 +1162,7 @@ Public Class ManualClean
                 Next dir1
             Catch
             End Try
-        Next y284
+        Next i
 
         '-- Logdateien --
 
@@ -1396,15 +1396,15 @@ Public Class ManualClean
 
         Dim Size = 0
 
-        For y306 As Integer = 0 To rar.Items.Count - 1
-            If rar.Items.Item(y306).SubItems(2).Text = "Ordner" Then Size += 1
+        For i As Integer = 0 To rar.Items.Count - 1
+            If rar.Items.Item(i).SubItems(2).Text = "Ordner" Then Size += 1
         Next
 
         Dim Size3 = "0 Byte"
 
-        For y307 As Integer = 0 To rar.Items.Count - 1
+        For i As Integer = 0 To rar.Items.Count - 1
             ' A folder row shows the size of its content, whose files are rows of their own.
-            If rar.Items.Item(y307).SubItems(2).Text = "Datei" Then Size3 = Warten.FileSizeAdd(Size3, rar.Items.Item(y307).SubItems(1).Text)
+            If rar.Items.Item(i).SubItems(2).Text = "Datei" Then Size3 = Warten.FileSizeAdd(Size3, rar.Items.Item(i).SubItems(1).Text)
         Next
 
         ' Same count rule as after cleanup: rows marked "Ordner" are folders, and all other rows
@@ -1476,12 +1476,12 @@ Public Class ManualClean
             ' German text, so changing the caption in only one place breaks the toggle.
             If Me.Button3.Text <> "Name wiederherstellen" Then
 
-                For y280 As Integer = 0 To rar.Items.Count - 1
-                    If rar.Items.Item(y280).SubItems(0).Text.Contains(System.Environment.UserName) Then
+                For i As Integer = 0 To rar.Items.Count - 1
+                    If rar.Items.Item(i).SubItems(0).Text.Contains(System.Environment.UserName) Then
                         ' Only column 0 is changed. The saved report reads this column, so it
                         ' contains the masked paths. Matching is case-sensitive, like
                         ' String.Replace elsewhere.
-                        rar.Items.Item(y280).SubItems(0).Text = rar.Items.Item(y280).SubItems(0).Text.Replace(System.Environment.UserName, "***")
+                        rar.Items.Item(i).SubItems(0).Text = rar.Items.Item(i).SubItems(0).Text.Replace(System.Environment.UserName, "***")
                     End If
                 Next
 
@@ -1489,11 +1489,11 @@ Public Class ManualClean
                 MsgBox("Ihr Benutzername wurde in der Logdatei erfolgreich zensiert!", MsgBoxStyle.Information, "Benutzername zensiert!")
             Else
 
-                For y281 As Integer = 0 To rar.Items.Count - 1
+                For i As Integer = 0 To rar.Items.Count - 1
                     ' Every "***" is turned back into the user name, including any that was
                     ' already in a path before masking.
-                    If rar.Items.Item(y281).SubItems(0).Text.Contains("***") Then
-                        rar.Items.Item(y281).SubItems(0).Text = rar.Items.Item(y281).SubItems(0).Text.Replace("***", System.Environment.UserName)
+                    If rar.Items.Item(i).SubItems(0).Text.Contains("***") Then
+                        rar.Items.Item(i).SubItems(0).Text = rar.Items.Item(i).SubItems(0).Text.Replace("***", System.Environment.UserName)
                     End If
                 Next
 
