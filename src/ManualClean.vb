@@ -570,115 +570,115 @@ Public Class ManualClean
             Catch : End Try
 
             Try
-                For Each lw278 In IO.Directory.GetFiles(UserProfileCensor, "*", System.IO.SearchOption.TopDirectoryOnly)
-                    If File.Exists(lw278) Then
-                        Dim NewSize = Warten.FileSize(lw278)
+                For Each lw In IO.Directory.GetFiles(UserProfileCensor, "*", System.IO.SearchOption.TopDirectoryOnly)
+                    If File.Exists(lw) Then
+                        Dim NewSize = Warten.FileSize(lw)
                         Try
-                            SetAttr(lw278, vbNormal)
-                            File.Delete(lw278)
-                            Dim NewItem = New ListViewItem(lw278)
+                            SetAttr(lw, vbNormal)
+                            File.Delete(lw)
+                            Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
                             rar.Items.Add(NewItem)
                         Catch : End Try
                     End If
-                Next lw278
+                Next lw
             Catch : End Try
 
             Try
-                For Each lw280 In IO.Directory.GetFiles(AppData & "Microsoft", "*", System.IO.SearchOption.TopDirectoryOnly)
-                    If File.Exists(lw280) Then
-                        Dim NewSize = Warten.FileSize(lw280)
+                For Each lw In IO.Directory.GetFiles(AppData & "Microsoft", "*", System.IO.SearchOption.TopDirectoryOnly)
+                    If File.Exists(lw) Then
+                        Dim NewSize = Warten.FileSize(lw)
                         Try
-                            SetAttr(lw280, vbNormal)
-                            File.Delete(lw280)
-                            Dim NewItem = New ListViewItem(lw280)
+                            SetAttr(lw, vbNormal)
+                            File.Delete(lw)
+                            Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
                             rar.Items.Add(NewItem)
                         Catch : End Try
                     End If
-                Next lw280
+                Next lw
             Catch : End Try
 
             Try
-                For Each lw281 In IO.Directory.GetFiles(LocalAppData, "*", System.IO.SearchOption.TopDirectoryOnly)
-                    If File.Exists(lw281) Then
-                        Dim NewSize = Warten.FileSize(lw281)
+                For Each lw In IO.Directory.GetFiles(LocalAppData, "*", System.IO.SearchOption.TopDirectoryOnly)
+                    If File.Exists(lw) Then
+                        Dim NewSize = Warten.FileSize(lw)
                         Try
-                            SetAttr(lw281, vbNormal)
-                            File.Delete(lw281)
-                            Dim NewItem = New ListViewItem(lw281)
+                            SetAttr(lw, vbNormal)
+                            File.Delete(lw)
+                            Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
                             rar.Items.Add(NewItem)
                         Catch : End Try
                     End If
-                Next lw281
+                Next lw
             Catch : End Try
 
             Try
-                For Each lw282 In IO.Directory.GetFiles(AppData, "*", System.IO.SearchOption.TopDirectoryOnly)
-                    If File.Exists(lw282) Then
-                        Dim NewSize = Warten.FileSize(lw282)
+                For Each lw In IO.Directory.GetFiles(AppData, "*", System.IO.SearchOption.TopDirectoryOnly)
+                    If File.Exists(lw) Then
+                        Dim NewSize = Warten.FileSize(lw)
                         Try
-                            SetAttr(lw282, vbNormal)
-                            File.Delete(lw282)
-                            Dim NewItem = New ListViewItem(lw282)
+                            SetAttr(lw, vbNormal)
+                            File.Delete(lw)
+                            Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
                             rar.Items.Add(NewItem)
                         Catch : End Try
                     End If
-                Next lw282
+                Next lw
             Catch : End Try
 
             Try
-                For Each lw283 In IO.Directory.GetFiles(AppData.Replace(Environment.UserName, "All Users") & "Microsoft", "*", System.IO.SearchOption.TopDirectoryOnly)
-                    If File.Exists(lw283) Then
-                        Dim NewSize = Warten.FileSize(lw283)
+                For Each lw In IO.Directory.GetFiles(AppData.Replace(Environment.UserName, "All Users") & "Microsoft", "*", System.IO.SearchOption.TopDirectoryOnly)
+                    If File.Exists(lw) Then
+                        Dim NewSize = Warten.FileSize(lw)
                         Try
-                            SetAttr(lw283, vbNormal)
-                            File.Delete(lw283)
-                            Dim NewItem = New ListViewItem(lw283)
+                            SetAttr(lw, vbNormal)
+                            File.Delete(lw)
+                            Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
                             rar.Items.Add(NewItem)
                         Catch : End Try
                     End If
-                Next lw283
+                Next lw
             Catch : End Try
 
             Try
-                For Each lw283a In IO.Directory.GetFiles(AppData.Replace(Environment.UserName, "All Users"), "*", System.IO.SearchOption.TopDirectoryOnly)
-                    If File.Exists(lw283a) Then
-                        Dim NewSize = Warten.FileSize(lw283a)
+                For Each lw In IO.Directory.GetFiles(AppData.Replace(Environment.UserName, "All Users"), "*", System.IO.SearchOption.TopDirectoryOnly)
+                    If File.Exists(lw) Then
+                        Dim NewSize = Warten.FileSize(lw)
                         Try
-                            SetAttr(lw283a, vbNormal)
-                            File.Delete(lw283a)
-                            Dim NewItem = New ListViewItem(lw283a)
+                            SetAttr(lw, vbNormal)
+                            File.Delete(lw)
+                            Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
                             rar.Items.Add(NewItem)
                         Catch : End Try
                     End If
-                Next lw283a
+                Next lw
             Catch : End Try
 
             Try
-                For Each lw284 In IO.Directory.GetFiles(UserProfile, "*", System.IO.SearchOption.TopDirectoryOnly)
-                    If File.Exists(lw284) Then
-                        Dim NewSize = Warten.FileSize(lw284)
+                For Each lw In IO.Directory.GetFiles(UserProfile, "*", System.IO.SearchOption.TopDirectoryOnly)
+                    If File.Exists(lw) Then
+                        Dim NewSize = Warten.FileSize(lw)
                         Try
-                            SetAttr(lw284, vbNormal)
-                            File.Delete(lw284)
-                            Dim NewItem = New ListViewItem(lw284)
+                            SetAttr(lw, vbNormal)
+                            File.Delete(lw)
+                            Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
                             rar.Items.Add(NewItem)
                         Catch : End Try
                     End If
-                Next lw284
+                Next lw
             Catch : End Try
 
         End If
@@ -1231,101 +1231,101 @@ Public Class ManualClean
             Catch : End Try
 
             Try
-                For Each lw278 In IO.Directory.GetFiles(UserProfileCensor, "*", System.IO.SearchOption.TopDirectoryOnly)
-                    If File.Exists(lw278) Then
-                        Dim NewSize = Warten.FileSize(lw278)
+                For Each lw In IO.Directory.GetFiles(UserProfileCensor, "*", System.IO.SearchOption.TopDirectoryOnly)
+                    If File.Exists(lw) Then
+                        Dim NewSize = Warten.FileSize(lw)
                         Try
-                            Dim NewItem = New ListViewItem(lw278)
+                            Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
                             rar.Items.Add(NewItem)
                         Catch : End Try
                     End If
-                Next lw278
+                Next lw
             Catch : End Try
 
             Try
-                For Each lw280 In IO.Directory.GetFiles(AppData & "Microsoft", "*", System.IO.SearchOption.TopDirectoryOnly)
-                    If File.Exists(lw280) Then
-                        Dim NewSize = Warten.FileSize(lw280)
+                For Each lw In IO.Directory.GetFiles(AppData & "Microsoft", "*", System.IO.SearchOption.TopDirectoryOnly)
+                    If File.Exists(lw) Then
+                        Dim NewSize = Warten.FileSize(lw)
                         Try
-                            Dim NewItem = New ListViewItem(lw280)
+                            Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
                             rar.Items.Add(NewItem)
                         Catch : End Try
                     End If
-                Next lw280
+                Next lw
             Catch : End Try
 
             Try
-                For Each lw281 In IO.Directory.GetFiles(LocalAppData, "*", System.IO.SearchOption.TopDirectoryOnly)
-                    If File.Exists(lw281) Then
-                        Dim NewSize = Warten.FileSize(lw281)
+                For Each lw In IO.Directory.GetFiles(LocalAppData, "*", System.IO.SearchOption.TopDirectoryOnly)
+                    If File.Exists(lw) Then
+                        Dim NewSize = Warten.FileSize(lw)
                         Try
-                            Dim NewItem = New ListViewItem(lw281)
+                            Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
                             rar.Items.Add(NewItem)
                         Catch : End Try
                     End If
-                Next lw281
+                Next lw
             Catch : End Try
 
             Try
-                For Each lw282 In IO.Directory.GetFiles(AppData, "*", System.IO.SearchOption.TopDirectoryOnly)
-                    If File.Exists(lw282) Then
-                        Dim NewSize = Warten.FileSize(lw282)
+                For Each lw In IO.Directory.GetFiles(AppData, "*", System.IO.SearchOption.TopDirectoryOnly)
+                    If File.Exists(lw) Then
+                        Dim NewSize = Warten.FileSize(lw)
                         Try
-                            Dim NewItem = New ListViewItem(lw282)
+                            Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
                             rar.Items.Add(NewItem)
                         Catch : End Try
                     End If
-                Next lw282
+                Next lw
             Catch : End Try
 
             Try
-                For Each lw283 In IO.Directory.GetFiles(AppData.Replace(Environment.UserName, "All Users") & "Microsoft", "*", System.IO.SearchOption.TopDirectoryOnly)
-                    If File.Exists(lw283) Then
-                        Dim NewSize = Warten.FileSize(lw283)
+                For Each lw In IO.Directory.GetFiles(AppData.Replace(Environment.UserName, "All Users") & "Microsoft", "*", System.IO.SearchOption.TopDirectoryOnly)
+                    If File.Exists(lw) Then
+                        Dim NewSize = Warten.FileSize(lw)
                         Try
-                            Dim NewItem = New ListViewItem(lw283)
+                            Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
                             rar.Items.Add(NewItem)
                         Catch : End Try
                     End If
-                Next lw283
+                Next lw
             Catch : End Try
 
             Try
-                For Each lw283a In IO.Directory.GetFiles(AppData.Replace(Environment.UserName, "All Users"), "*", System.IO.SearchOption.TopDirectoryOnly)
-                    If File.Exists(lw283a) Then
-                        Dim NewSize = Warten.FileSize(lw283a)
+                For Each lw In IO.Directory.GetFiles(AppData.Replace(Environment.UserName, "All Users"), "*", System.IO.SearchOption.TopDirectoryOnly)
+                    If File.Exists(lw) Then
+                        Dim NewSize = Warten.FileSize(lw)
                         Try
-                            Dim NewItem = New ListViewItem(lw283a)
+                            Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
                             rar.Items.Add(NewItem)
                         Catch : End Try
                     End If
-                Next lw283a
+                Next lw
             Catch : End Try
 
             Try
-                For Each lw284 In IO.Directory.GetFiles(UserProfile, "*", System.IO.SearchOption.TopDirectoryOnly)
-                    If File.Exists(lw284) Then
-                        Dim NewSize = Warten.FileSize(lw284)
+                For Each lw In IO.Directory.GetFiles(UserProfile, "*", System.IO.SearchOption.TopDirectoryOnly)
+                    If File.Exists(lw) Then
+                        Dim NewSize = Warten.FileSize(lw)
                         Try
-                            Dim NewItem = New ListViewItem(lw284)
+                            Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
                             rar.Items.Add(NewItem)
                         Catch : End Try
                     End If
-                Next lw284
+                Next lw
             Catch : End Try
 
         End If
