@@ -753,23 +753,23 @@ Public Class ManualClean
 
         If CheckBox9.Checked = True Then Shell("ipconfig /flushdns", AppWinStyle.Hide)
 
-        ' Size counts the folder rows. The file count is the remaining rows.
-        Dim Size3 = "0 Byte"
-        Dim Size As Integer = 0
+        ' FolderCount counts the folder rows. The file count is the remaining rows.
+        Dim TotalSize = "0 Byte"
+        Dim FolderCount As Integer = 0
 
         For i As Integer = 0 To rar.Items.Count - 1
             ' Column 2 holds the literal "Datei" or "Ordner", and the folder count depends on this
             ' exact text.
-            If rar.Items.Item(i).SubItems(2).Text = "Ordner" Then Size += 1
+            If rar.Items.Item(i).SubItems(2).Text = "Ordner" Then FolderCount += 1
         Next
 
         For i As Integer = 0 To rar.Items.Count - 1
             ' Sizes are summed as the display strings from column 1, starting from "0 Byte".
-            Size3 = Warten.FileSizeAdd(Size3, rar.Items.Item(i).SubItems(1).Text)
+            TotalSize = Warten.FileSizeAdd(TotalSize, rar.Items.Item(i).SubItems(1).Text)
         Next
 
         ' For example, 10 rows of which 3 are folders is reported as 7 files and 3 folders.
-        Label1.Text = "Es wurde(n) insgesamt " & rar.Items.Count - Size & " Datei(en) und " & Size & " Ordner gelöscht, mit einer insgesamten Größe von " & Size3 & "!"
+        Label1.Text = "Es wurde(n) insgesamt " & rar.Items.Count - FolderCount & " Datei(en) und " & FolderCount & " Ordner gelöscht, mit einer insgesamten Größe von " & TotalSize & "!"
         ' Green marks a finished cleanup. The save handler checks this exact colour to head the
         ' report as a cleanup, and any other colour is reported as an analysis.
         Label1.ForeColor = Color.Green
@@ -1394,22 +1394,22 @@ Public Class ManualClean
             If Not Gefunden.Add(Eintrag.Text) Then rar.Items.Remove(Eintrag)
         Next
 
-        Dim Size = 0
+        Dim FolderCount = 0
 
         For i As Integer = 0 To rar.Items.Count - 1
-            If rar.Items.Item(i).SubItems(2).Text = "Ordner" Then Size += 1
+            If rar.Items.Item(i).SubItems(2).Text = "Ordner" Then FolderCount += 1
         Next
 
-        Dim Size3 = "0 Byte"
+        Dim TotalSize = "0 Byte"
 
         For i As Integer = 0 To rar.Items.Count - 1
             ' A folder row shows the size of its content, whose files are rows of their own.
-            If rar.Items.Item(i).SubItems(2).Text = "Datei" Then Size3 = Warten.FileSizeAdd(Size3, rar.Items.Item(i).SubItems(1).Text)
+            If rar.Items.Item(i).SubItems(2).Text = "Datei" Then TotalSize = Warten.FileSizeAdd(TotalSize, rar.Items.Item(i).SubItems(1).Text)
         Next
 
         ' Same count rule as after cleanup: rows marked "Ordner" are folders, and all other rows
         ' are files.
-        Label1.Text = "Es wurde(n) insgesamt " & rar.Items.Count - Size & " Datei(en) und " & Size & " Ordner entdeckt, mit einer insgesamten Größe von " & Size3 & "!"
+        Label1.Text = "Es wurde(n) insgesamt " & rar.Items.Count - FolderCount & " Datei(en) und " & FolderCount & " Ordner entdeckt, mit einer insgesamten Größe von " & TotalSize & "!"
         ' OrangeRed rather than Green, so a report saved after this run is headed as an analysis.
         Label1.ForeColor = Color.OrangeRed
 
