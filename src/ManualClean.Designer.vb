@@ -44,7 +44,7 @@ Partial Class ManualClean
         Me.CheckBox13 = New System.Windows.Forms.CheckBox
         Me.CheckBox12 = New System.Windows.Forms.CheckBox
         Me.CheckBox11 = New System.Windows.Forms.CheckBox
-        Me.rar = New System.Windows.Forms.ListView
+        Me.ResultList = New System.Windows.Forms.ListView
         Me.ColumnHeader1 = New System.Windows.Forms.ColumnHeader
         Me.ColumnHeader2 = New System.Windows.Forms.ColumnHeader
         Me.ColumnHeader3 = New System.Windows.Forms.ColumnHeader
@@ -332,20 +332,20 @@ Partial Class ManualClean
         Me.CheckBox11.Text = "Mozilla Internetverlauf"
         Me.CheckBox11.UseVisualStyleBackColor = True
         '
-        'rar
+        'ResultList
         '
-        Me.rar.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+        Me.ResultList.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.rar.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader1, Me.ColumnHeader2, Me.ColumnHeader3})
-        Me.rar.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.Nonclickable
-        Me.rar.Location = New System.Drawing.Point(239, 121)
-        Me.rar.MultiSelect = False
-        Me.rar.Name = "rar"
-        Me.rar.Size = New System.Drawing.Size(417, 286)
-        Me.rar.TabIndex = 11
-        Me.rar.UseCompatibleStateImageBehavior = False
-        Me.rar.View = System.Windows.Forms.View.Details
+        Me.ResultList.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader1, Me.ColumnHeader2, Me.ColumnHeader3})
+        Me.ResultList.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.Nonclickable
+        Me.ResultList.Location = New System.Drawing.Point(239, 121)
+        Me.ResultList.MultiSelect = False
+        Me.ResultList.Name = "ResultList"
+        Me.ResultList.Size = New System.Drawing.Size(417, 286)
+        Me.ResultList.TabIndex = 11
+        Me.ResultList.UseCompatibleStateImageBehavior = False
+        Me.ResultList.View = System.Windows.Forms.View.Details
         '
         'ColumnHeader1
         '
@@ -506,7 +506,7 @@ Partial Class ManualClean
         Me.Controls.Add(Me.Button4)
         Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.Button1)
-        Me.Controls.Add(Me.rar)
+        Me.Controls.Add(Me.ResultList)
         Me.Controls.Add(Me.PictureBox1)
         Me.Controls.Add(Me.TabControl1)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
@@ -529,7 +529,7 @@ Partial Class ManualClean
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
     Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
-    Friend WithEvents rar As System.Windows.Forms.ListView
+    Friend WithEvents ResultList As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader

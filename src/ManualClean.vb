@@ -27,8 +27,8 @@ Public Class ManualClean
 
         ' Items.Count is an Integer used as a condition, and any nonzero count is True. Clearing
         ' first makes the list and the totals cover only this run.
-        If Me.rar.Items.Count Then
-            Me.rar.Items.Clear()
+        If Me.ResultList.Items.Count Then
+            Me.ResultList.Items.Clear()
         End If
 
         Label1.Text = "Die Bereinigung läuft, bitte haben Sie etwas Geduld ..."
@@ -410,7 +410,7 @@ Public Class ManualClean
                         Dim NewItem = New ListViewItem(Dateien(i))
                         NewItem.SubItems.Add(NewSize)
                         NewItem.SubItems.Add("Datei")
-                        rar.Items.Add(NewItem)
+                        ResultList.Items.Add(NewItem)
                     Catch
                     End Try
 
@@ -441,7 +441,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(file1)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch
                         End Try
                     End If
@@ -471,7 +471,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(dir1)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Ordner")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch
                         End Try
                     End If
@@ -505,7 +505,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lo)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lo
@@ -523,7 +523,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(l)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next l
@@ -539,7 +539,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(l)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next l
@@ -563,7 +563,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -579,7 +579,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -595,7 +595,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -611,7 +611,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -627,7 +627,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -643,7 +643,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -659,7 +659,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -675,7 +675,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -698,7 +698,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(avi)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next avi
@@ -720,7 +720,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(logs)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next logs
@@ -740,7 +740,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(log)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next log
@@ -757,19 +757,19 @@ Public Class ManualClean
         Dim TotalSize = "0 Byte"
         Dim FolderCount As Integer = 0
 
-        For i As Integer = 0 To rar.Items.Count - 1
+        For i As Integer = 0 To ResultList.Items.Count - 1
             ' Column 2 holds the literal "Datei" or "Ordner", and the folder count depends on this
             ' exact text.
-            If rar.Items.Item(i).SubItems(2).Text = "Ordner" Then FolderCount += 1
+            If ResultList.Items.Item(i).SubItems(2).Text = "Ordner" Then FolderCount += 1
         Next
 
-        For i As Integer = 0 To rar.Items.Count - 1
+        For i As Integer = 0 To ResultList.Items.Count - 1
             ' Sizes are summed as the display strings from column 1, starting from "0 Byte".
-            TotalSize = Warten.FileSizeAdd(TotalSize, rar.Items.Item(i).SubItems(1).Text)
+            TotalSize = Warten.FileSizeAdd(TotalSize, ResultList.Items.Item(i).SubItems(1).Text)
         Next
 
         ' For example, 10 rows of which 3 are folders is reported as 7 files and 3 folders.
-        Label1.Text = "Es wurde(n) insgesamt " & rar.Items.Count - FolderCount & " Datei(en) und " & FolderCount & " Ordner gelöscht, mit einer insgesamten Größe von " & TotalSize & "!"
+        Label1.Text = "Es wurde(n) insgesamt " & ResultList.Items.Count - FolderCount & " Datei(en) und " & FolderCount & " Ordner gelöscht, mit einer insgesamten Größe von " & TotalSize & "!"
         ' Green marks a finished cleanup. The save handler checks this exact colour to head the
         ' report as a cleanup, and any other colour is reported as an analysis.
         Label1.ForeColor = Color.Green
@@ -787,8 +787,8 @@ Public Class ManualClean
 
         ' This handler builds the same path set as the cleanup handler but only lists matches;
         ' nothing is changed on disk. Any path added to one handler must be added to the other.
-        If Me.rar.Items.Count Then
-            Me.rar.Items.Clear()
+        If Me.ResultList.Items.Count Then
+            Me.ResultList.Items.Clear()
         End If
 
         Label1.Text = "Die Analyse läuft, bitte haben Sie etwas Geduld ..."
@@ -1112,7 +1112,7 @@ Public Class ManualClean
                         Dim NewItem = New ListViewItem(Dateien(i))
                         NewItem.SubItems.Add(NewSize)
                         NewItem.SubItems.Add("Datei")
-                        rar.Items.Add(NewItem)
+                        ResultList.Items.Add(NewItem)
                     Catch
                     End Try
 
@@ -1133,7 +1133,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(file1)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch
                         End Try
                     End If
@@ -1155,7 +1155,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(dir1)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Ordner")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch
                         End Try
                     End If
@@ -1176,7 +1176,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(w)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next w
@@ -1190,7 +1190,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(c)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next c
@@ -1204,7 +1204,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(t)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next t
@@ -1224,7 +1224,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -1238,7 +1238,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -1252,7 +1252,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -1266,7 +1266,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -1280,7 +1280,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -1294,7 +1294,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -1308,7 +1308,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -1322,7 +1322,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(lw)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next lw
@@ -1342,7 +1342,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(avi)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next avi
@@ -1362,7 +1362,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(logs)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next logs
@@ -1376,7 +1376,7 @@ Public Class ManualClean
                             Dim NewItem = New ListViewItem(log)
                             NewItem.SubItems.Add(NewSize)
                             NewItem.SubItems.Add("Datei")
-                            rar.Items.Add(NewItem)
+                            ResultList.Items.Add(NewItem)
                         Catch : End Try
                     End If
                 Next log
@@ -1390,26 +1390,26 @@ Public Class ManualClean
         ' file in a temporary folder. Cleanup deletes it in the first pass that reaches it and
         ' lists it once, so the first row is kept here and the later ones are removed.
         Dim Gefunden As New HashSet(Of String)
-        For Each Eintrag As ListViewItem In rar.Items.Cast(Of ListViewItem)().ToArray()
-            If Not Gefunden.Add(Eintrag.Text) Then rar.Items.Remove(Eintrag)
+        For Each Eintrag As ListViewItem In ResultList.Items.Cast(Of ListViewItem)().ToArray()
+            If Not Gefunden.Add(Eintrag.Text) Then ResultList.Items.Remove(Eintrag)
         Next
 
         Dim FolderCount = 0
 
-        For i As Integer = 0 To rar.Items.Count - 1
-            If rar.Items.Item(i).SubItems(2).Text = "Ordner" Then FolderCount += 1
+        For i As Integer = 0 To ResultList.Items.Count - 1
+            If ResultList.Items.Item(i).SubItems(2).Text = "Ordner" Then FolderCount += 1
         Next
 
         Dim TotalSize = "0 Byte"
 
-        For i As Integer = 0 To rar.Items.Count - 1
+        For i As Integer = 0 To ResultList.Items.Count - 1
             ' A folder row shows the size of its content, whose files are rows of their own.
-            If rar.Items.Item(i).SubItems(2).Text = "Datei" Then TotalSize = Warten.FileSizeAdd(TotalSize, rar.Items.Item(i).SubItems(1).Text)
+            If ResultList.Items.Item(i).SubItems(2).Text = "Datei" Then TotalSize = Warten.FileSizeAdd(TotalSize, ResultList.Items.Item(i).SubItems(1).Text)
         Next
 
         ' Same count rule as after cleanup: rows marked "Ordner" are folders, and all other rows
         ' are files.
-        Label1.Text = "Es wurde(n) insgesamt " & rar.Items.Count - FolderCount & " Datei(en) und " & FolderCount & " Ordner entdeckt, mit einer insgesamten Größe von " & TotalSize & "!"
+        Label1.Text = "Es wurde(n) insgesamt " & ResultList.Items.Count - FolderCount & " Datei(en) und " & FolderCount & " Ordner entdeckt, mit einer insgesamten Größe von " & TotalSize & "!"
         ' OrangeRed rather than Green, so a report saved after this run is headed as an analysis.
         Label1.ForeColor = Color.OrangeRed
 
@@ -1470,18 +1470,18 @@ Public Class ManualClean
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
-        If Me.rar.Items.Count Then
+        If Me.ResultList.Items.Count Then
 
             ' The button caption doubles as the masking state. The comparison uses the exact
             ' German text, so changing the caption in only one place breaks the toggle.
             If Me.Button3.Text <> "Name wiederherstellen" Then
 
-                For i As Integer = 0 To rar.Items.Count - 1
-                    If rar.Items.Item(i).SubItems(0).Text.Contains(System.Environment.UserName) Then
+                For i As Integer = 0 To ResultList.Items.Count - 1
+                    If ResultList.Items.Item(i).SubItems(0).Text.Contains(System.Environment.UserName) Then
                         ' Only column 0 is changed. The saved report reads this column, so it
                         ' contains the masked paths. Matching is case-sensitive, like
                         ' String.Replace elsewhere.
-                        rar.Items.Item(i).SubItems(0).Text = rar.Items.Item(i).SubItems(0).Text.Replace(System.Environment.UserName, "***")
+                        ResultList.Items.Item(i).SubItems(0).Text = ResultList.Items.Item(i).SubItems(0).Text.Replace(System.Environment.UserName, "***")
                     End If
                 Next
 
@@ -1489,11 +1489,11 @@ Public Class ManualClean
                 MsgBox("Ihr Benutzername wurde in der Logdatei erfolgreich zensiert!", MsgBoxStyle.Information, "Benutzername zensiert!")
             Else
 
-                For i As Integer = 0 To rar.Items.Count - 1
+                For i As Integer = 0 To ResultList.Items.Count - 1
                     ' Every "***" is turned back into the user name, including any that was
                     ' already in a path before masking.
-                    If rar.Items.Item(i).SubItems(0).Text.Contains("***") Then
-                        rar.Items.Item(i).SubItems(0).Text = rar.Items.Item(i).SubItems(0).Text.Replace("***", System.Environment.UserName)
+                    If ResultList.Items.Item(i).SubItems(0).Text.Contains("***") Then
+                        ResultList.Items.Item(i).SubItems(0).Text = ResultList.Items.Item(i).SubItems(0).Text.Replace("***", System.Environment.UserName)
                     End If
                 Next
 
@@ -1510,7 +1510,7 @@ Public Class ManualClean
 
     Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
-        If Me.rar.Items.Count Then
+        If Me.ResultList.Items.Count Then
 
             ' The dialog result is not checked; FileName is checked instead. It is reset to
             ' Nothing at the end of this handler, so a cancelled dialog is seen as no choice.
@@ -1594,9 +1594,9 @@ Public Class ManualClean
 
                 '-- Strings in Logdatei schreiben --
 
-                For index As Integer = 0 To rar.Items.Count - 1
+                For index As Integer = 0 To ResultList.Items.Count - 1
                     ' One line per row: the path and the size text. Column 2 is not written.
-                    objStreamWriter.WriteLine(rar.Items(index).SubItems(0).Text & " - " & rar.Items(index).SubItems(1).Text)
+                    objStreamWriter.WriteLine(ResultList.Items(index).SubItems(0).Text & " - " & ResultList.Items(index).SubItems(1).Text)
                 Next index
 
                 '-- Ende --

@@ -32,7 +32,7 @@ Public Class CleanupTests
 
     ' The rows of the list: path, size and kind.
     Private Shared Function Rows(ByVal form As ZalroRa.ManualClean) As String()
-        Return form.rar.Items.Cast(Of ListViewItem)().
+        Return form.ResultList.Items.Cast(Of ListViewItem)().
             Select(Function(i) String.Join(" | ", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).
             OrderBy(Function(r) r).ToArray()
     End Function

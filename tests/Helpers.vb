@@ -74,7 +74,7 @@ Friend Module Helpers
 
     ' The paths listed in the window.
     Function Listed(ByVal form As ZalroRa.ManualClean) As List(Of String)
-        Return form.rar.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()
+        Return form.ResultList.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()
     End Function
 
 End Module
